@@ -62,9 +62,10 @@ Public Class main
                     failedWebhooks = failedWebhooks + 1
                 End Try
             Next
-            If backupOption.Checked = False Then
+            If backupOption.Checked = False AndAlso IO.Directory.GetFileSystemEntries(DWApath.SelectedPath & "\profiles.original").Length = totalWebhooks - failedWebhooks Then
                 ' This runs after the loop, so the originals stay readable until every profile has
-                ' been attempted.
+                ' been attempted. They are kept when a profile failed or other files or folders
+                ' were not carried over, as those exist only there.
                 IO.Directory.Delete(DWApath.SelectedPath & "\profiles.original", True)
             End If
             ' Migrated is total minus failed. For example, 10 profiles with 2 failures reports 8.

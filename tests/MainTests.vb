@@ -131,12 +131,16 @@ Public Class MainTests
     End Sub
 
     <Fact>
-    Public Sub Migrate_WithBackupOff_RemovesOriginals()
+    Public Sub Migrate_WithBackupOff_RemovesOriginals_UnlessSomethingWasLeftBehind()
         WriteProfiles("a.dwh")
         Open(folder)
         Answer(Sub() form.backupOption.Checked = False, DialogResult.OK)
         Answer(AddressOf form.migrateButton.PerformClick, DialogResult.OK)
         Assert.False(IO.Directory.Exists(original))
         Assert.Equal("https://discord.com/api/webhooks/1/a.dwh", IO.File.ReadAllLines(IO.Path.Combine(profiles, "a.dwh"))(0))
+        IO.File.WriteAllText(IO.Path.Combine(profiles, "empty.dwh"), "")
+        IO.File.WriteAllText(IO.Path.Combine(profiles, "notes.txt"), "other")
+        Answer(AddressOf form.migrateButton.PerformClick, DialogResult.OK)
+        Assert.Equal({"a.dwh", "empty.dwh", "notes.txt"}, IO.Directory.GetFiles(original).Select(AddressOf IO.Path.GetFileName).OrderBy(Function(n) n))
     End Sub
 End Class

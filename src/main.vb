@@ -1,7 +1,7 @@
 Public Class main
 
     Private Sub main_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        verDisp.Text = "Version:" & vbNewLine & FileVersionInfo.GetVersionInfo(Application.ExecutablePath).ProductVersion.ToString
+        verDisp.Text = "Version:" & vbNewLine & FileVersionInfo.GetVersionInfo(Application.ExecutablePath).ProductVersion
         MsgBox("In June 2020, Discord has migrated their website from ""discordapp.com"" to ""discord.com"". At the moment, all requests going to ""discordapp.com"" are still handled, however this will no longer be the case after November 7, 2020. At that point, all webhooks containing the old domain in their URL will cease to work unless each one of them is edited individually, and with this tool you can migrate all of your saved webhooks to the new domain with just a few clicks.", vbInformation + vbOKOnly, "DWH Migration Utility")
     End Sub
 

@@ -38,23 +38,23 @@ Public Class main
             ' folder.
             IO.Directory.Move(DWApath.SelectedPath & "\profiles", DWApath.SelectedPath & "\profiles.original")
             IO.Directory.CreateDirectory(DWApath.SelectedPath & "\profiles")
-            Dim webhookContent As String
+            Dim webhookUrl As String
             Dim webhookName As String
             Dim webhookMessage As String
             ' Only *.dwh files are carried over. Other files stay in profiles.original only.
             For Each DWH As String In IO.Directory.GetFiles(DWApath.SelectedPath & "\profiles.original", "*.dwh")
                 totalWebhooks = totalWebhooks + 1
                 Try
-                    Dim DWHcontent As IO.StreamReader = My.Computer.FileSystem.OpenTextFileReader(DWH)
-                    webhookContent = DWHcontent.ReadLine()
-                    webhookName = DWHcontent.ReadLine()
-                    webhookMessage = DWHcontent.ReadLine()
-                    DWHcontent.Close()
+                    Dim DWHreader As IO.StreamReader = My.Computer.FileSystem.OpenTextFileReader(DWH)
+                    webhookUrl = DWHreader.ReadLine()
+                    webhookName = DWHreader.ReadLine()
+                    webhookMessage = DWHreader.ReadLine()
+                    DWHreader.Close()
                     ' Only the first line, the webhook address, is rewritten. The name and message
                     ' lines are copied unchanged. The match is case-sensitive and needs the https
                     ' prefix and trailing slash.
-                    webhookContent = webhookContent.Replace("https://discordapp.com/", "https://discord.com/")
-                    Dim webhookDatas() As String = {webhookContent, webhookName, webhookMessage}
+                    webhookUrl = webhookUrl.Replace("https://discordapp.com/", "https://discord.com/")
+                    Dim webhookDatas() As String = {webhookUrl, webhookName, webhookMessage}
                     IO.File.WriteAllLines(DWApath.SelectedPath & "\profiles\" & IO.Path.GetFileName(DWH), webhookDatas)
                 Catch
                     ' Any exception counts the profile as failed. No copy of it is written to
